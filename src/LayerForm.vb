@@ -2,12 +2,12 @@ Option Strict Off
 Option Explicit On
 
 Public Class LayerForm
-    Private Declare Function WindowFromPoint Lib "user32" (ByVal xPoint As Integer, ByVal yPoint As Integer) As IntPtr
+    Friend Declare Function WindowFromPoint Lib "user32" (ByVal xPoint As Integer, ByVal yPoint As Integer) As IntPtr
     ''' <summary>
     ''' RECT is a Class, so ByVal passes a pointer that the call fills in. As a Structure it would
     ''' need ByRef.
     ''' </summary>
-    Private Declare Function GetWindowRect Lib "user32" (ByVal hwnd As IntPtr, ByVal lpRect As RECT) As Integer
+    Friend Declare Function GetWindowRect Lib "user32" (ByVal hwnd As IntPtr, ByVal lpRect As RECT) As Integer
 
     Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
 
@@ -19,11 +19,11 @@ Public Class LayerForm
         Public Bottom As Integer
     End Class
 
-    Private Declare Function GetAncestor Lib "user32" (ByVal hwnd As IntPtr, _
+    Friend Declare Function GetAncestor Lib "user32" (ByVal hwnd As IntPtr, _
                 ByVal gaFlags As Integer) As IntPtr
 
     Private Const GA_PARENT As Integer = 1
-    Private Const GA_ROOT As Integer = 2
+    Friend Const GA_ROOT As Integer = 2
     Private Const GA_ROOTOWNER As Integer = 3
     Private Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As IntPtr) As Boolean
     Private Declare Function BringWindowToTop Lib "user32" (ByVal hwnd As IntPtr) As Boolean
