@@ -40,13 +40,11 @@ Partial Class MenuForm
         '
         Me.ObjectTSB.Name = "ObjectTSB"
         Me.ObjectTSB.Text = "Object"
-        Me.ObjectTSB.ToolTipText = "Capture the window under the next click."
         '
         'RectangleTSB
         '
         Me.RectangleTSB.Name = "RectangleTSB"
         Me.RectangleTSB.Text = "Rectangle"
-        Me.RectangleTSB.ToolTipText = "Capture a rectangle of the screen."
         '
         'ExitTSB
         '

@@ -39,12 +39,10 @@ Partial Class ToolBarForm
         '
         Me.CaptureRectangleTSB.Name = "CaptureRectangleTSB"
         Me.CaptureRectangleTSB.Text = "Capture"
-        Me.CaptureRectangleTSB.ToolTipText = "Copy the inside of the rectangle to the clipboard."
         '
         'wLabel
         '
         Me.wLabel.Name = "wLabel"
-        Me.wLabel.ToolTipText = "Width"
         '
         'xLabel
         '
@@ -54,7 +52,6 @@ Partial Class ToolBarForm
         'hLabel
         '
         Me.hLabel.Name = "hLabel"
-        Me.hLabel.ToolTipText = "Height"
         '
         'ToolBarForm
         '

@@ -17,9 +17,10 @@ Public Class ShapeTests
 
     <Fact>
     Public Sub Diameter_IsCutToTheShorterSide()
-        ' r 30 asks for arcs 60 wide on a side 40 long; cut to 40, the outline stays in its rectangle.
-        Assert.Equal(New RectangleF(10, 20, 100, 40), Shape.RoundedRectangle(rec, 30).GetBounds())
-        Assert.Equal(New RectangleF(10, 20, 40, 100), Shape.RoundedRectangle(New Rectangle(10, 20, 40, 100), 30).GetBounds())
+        ' r 30 asks for arcs 60 wide; on a side 40 long they are cut to 40, so the first arc starts
+        ' 20 from the top-right corner.
+        Assert.Equal(New Point(90, 20), Point.Round(Shape.RoundedRectangle(rec, 30).PathPoints(0)))
+        Assert.Equal(New Point(30, 20), Point.Round(Shape.RoundedRectangle(New Rectangle(10, 20, 40, 100), 30).PathPoints(0)))
 
         Dim region As Region = Shape.RoundedRegion(New Size(40, 100), 30)
         Assert.True(region.IsVisible(20, 1))
