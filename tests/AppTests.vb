@@ -15,7 +15,9 @@ Public Class AppTests
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each p As Process In started
             If Not p.HasExited Then p.Kill()
+            p.WaitForExit()
         Next
+        Directory.Delete(home, True)
     End Sub
 
     Private Function Start(Optional ByVal withUser32 As Boolean = True) As Process
