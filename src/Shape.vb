@@ -97,6 +97,7 @@ Public Class Shape
         Else
             If d > rSize.Width Then d = rSize.Width
         End If
+        r = d \ 2
 
         gp.StartFigure()
 

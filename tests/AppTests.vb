@@ -72,8 +72,9 @@ Public Class AppTests
         Assert.InRange(menu.X * 2 + menu.Width - Screen.PrimaryScreen.Bounds.Width, -2, 2)
 
         ' Square at the top edge, rounded off below, and outlined.
+        ' A first start may take a while to paint.
+        Assert.True(PumpUntil(Function() ScreenShot(menu).GetPixel(0, 0).ToArgb() = SystemColors.ControlDark.ToArgb()))
         Dim shot As Bitmap = ScreenShot(menu)
-        Assert.Equal(SystemColors.ControlDark.ToArgb(), shot.GetPixel(0, 0).ToArgb())
         Assert.Equal(Color.Black.ToArgb(), shot.GetPixel(0, menu.Height - 1).ToArgb())
         Assert.Equal(SystemColors.ControlDark.ToArgb(), shot.GetPixel(menu.Width \ 2, menu.Height - 1).ToArgb())
     End Sub

@@ -26,6 +26,8 @@ Public Class ShapeTests
         Assert.True(region.IsVisible(20, 1))
         Assert.False(region.IsVisible(3, 3))
         Assert.True(region.IsVisible(20, 50))
+        ' The edges take the cut radius too, so none runs back past the arcs and out of the size.
+        Assert.Equal(New Rectangle(0, 0, 40, 100), Rectangle.Round(Shape.RoundedRegion(New Size(40, 100), 50).GetBounds(Graphics.FromImage(New Bitmap(1, 1)))))
     End Sub
 
     <Fact>
