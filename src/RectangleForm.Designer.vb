@@ -121,7 +121,7 @@ Partial Class RectangleForm
         Me.Cursor = System.Windows.Forms.Cursors.SizeAll
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
         Me.MinimumSize = New System.Drawing.Size(32, 32)
-        Me.Name = "Form2"
+        Me.Name = "RectangleForm"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

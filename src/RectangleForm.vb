@@ -4,40 +4,40 @@
 ''' </summary>
 Public Class RectangleForm
     Dim pt As New Point
-    Dim tollbarFrm As ToolBarForm
+    Dim toolBarFrm As ToolBarForm
     Private Sub CancelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelToolStripMenuItem.Click
         Me.Close()
     End Sub
-    Private Sub Form3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub RectangleForm_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         ' Shares the toolbar button's handler; does nothing while that button is disabled.
-        tollbarFrm.CaptureRectangleTSB.PerformClick()
+        toolBarFrm.CaptureRectangleTSB.PerformClick()
     End Sub
-    Private Sub Form2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub RectangleForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         MenuForm.ObjectTSB.Enabled = True
     End Sub
-    Private Sub Form3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub RectangleForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         pt = e.Location
     End Sub
-    Private Sub Form2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
+    Private Sub RectangleForm_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         Me.Focus()
     End Sub
-    Private Sub Form3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub RectangleForm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         ' For a Point, Nothing is (0,0); MouseUp resets to it.
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso pt <> Nothing Then
             Me.Left += (e.X - pt.X)
             Me.Top += (e.Y - pt.Y)
         End If
     End Sub
-    Private Sub Form3_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub RectangleForm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         pt = Nothing
     End Sub
     Private Sub RectangleForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Must exist before the first Paint, which writes its labels.
-        tollbarFrm = New ToolBarForm
-        tollbarFrm.Left = Me.Left - 200
-        tollbarFrm.Top = Me.Top
-        tollbarFrm.Owner = Me
-        tollbarFrm.Show()
+        toolBarFrm = New ToolBarForm
+        toolBarFrm.Left = Me.Left - 200
+        toolBarFrm.Top = Me.Top
+        toolBarFrm.Owner = Me
+        toolBarFrm.Show()
         ' Re-enabled in FormClosed.
         MenuForm.ObjectTSB.Enabled = False
     End Sub
@@ -49,14 +49,14 @@ Public Class RectangleForm
         rp.Dispose()
 
         ' Inner size of the outline: panel 230 gives r 218; pen width 2 shows 216.
-        tollbarFrm.wLabel.Text = r.Width - My.Settings.PenWidth
-        tollbarFrm.hLabel.Text = r.Height - My.Settings.PenWidth
+        toolBarFrm.wLabel.Text = r.Width - My.Settings.PenWidth
+        toolBarFrm.hLabel.Text = r.Height - My.Settings.PenWidth
 
         Me.MinimumSize = New Size(32 + My.Settings.PenWidth, 32 + My.Settings.PenWidth)
         If r.Width - My.Settings.PenWidth > 0 AndAlso r.Height - My.Settings.PenWidth > 0 Then
-            tollbarFrm.CaptureRectangleTSB.Enabled = True
+            toolBarFrm.CaptureRectangleTSB.Enabled = True
         Else
-            tollbarFrm.CaptureRectangleTSB.Enabled = False
+            toolBarFrm.CaptureRectangleTSB.Enabled = False
         End If
     End Sub
 End Class
