@@ -27,7 +27,7 @@ Partial Class LayerForm
         '
         Me.Timer1.Interval = 2
         '
-        'Form4
+        'LayerForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -35,7 +35,7 @@ Partial Class LayerForm
         Me.ClientSize = New System.Drawing.Size(81, 21)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Location = New System.Drawing.Point(-10000, -10000)
-        Me.Name = "Form4"
+        Me.Name = "LayerForm"
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual

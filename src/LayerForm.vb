@@ -31,9 +31,8 @@ Public Class LayerForm
     Private rec As New Rectangle
     Private prec As New Rectangle
 
-    Private Sub Form4_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub LayerForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Dim mypen As New Pen(Color.Red, 3)
-        Dim p As Point = Me.Location
         e.Graphics.DrawRectangle(mypen, rec.X, rec.Y, rec.Width, rec.Height)
         mypen.Dispose()
 
@@ -41,27 +40,27 @@ Public Class LayerForm
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim hwndMouse As IntPtr = IntPtr.Zero
-        Dim ph As IntPtr = IntPtr.Zero
+        Dim hwndRoot As IntPtr = IntPtr.Zero
         Dim r As New RECT
 
         hwndMouse = WindowFromPoint(Control.MousePosition.X, Control.MousePosition.Y)
 
         ' GA_ROOT maps a child control to its top-level window for the focus checks, but the frame
         ' still uses the child's own rectangle.
-        ph = GetAncestor(hwndMouse, GA_ROOT)
+        hwndRoot = GetAncestor(hwndMouse, GA_ROOT)
 
         ' Skipping the current foreground window avoids calling SetForegroundWindow on every 2 ms
         ' tick.
-        If ph <> Me.Handle AndAlso ph <> GetForegroundWindow() Then
-            SetForegroundWindow(ph)
+        If hwndRoot <> Me.Handle AndAlso hwndRoot <> GetForegroundWindow() Then
+            SetForegroundWindow(hwndRoot)
         End If
 
-        If ph <> MenuForm.Handle AndAlso ph <> Me.Handle Then
+        If hwndRoot <> MenuForm.Handle AndAlso hwndRoot <> Me.Handle Then
             BringWindowToTop(Me.Handle)
         End If
 
         ' No window or the menu clears the frame.
-        If ph <> IntPtr.Zero AndAlso ph <> MenuForm.Handle Then
+        If hwndRoot <> IntPtr.Zero AndAlso hwndRoot <> MenuForm.Handle Then
             GetWindowRect(hwndMouse, r)
 
             ' The frame sits 2 px outside the window. For Left 100 and Right 300, X is 98 and
@@ -82,7 +81,7 @@ Public Class LayerForm
         prec = rec
     End Sub
 
-    Private Sub Form4_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+    Private Sub LayerForm_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Visible Then
             Timer1.Enabled = True
         Else

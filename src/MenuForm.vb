@@ -58,8 +58,8 @@ Public Class MenuForm
         LayerForm.Hide()
 
         Dim hwnd As IntPtr = LayerForm.WindowFromPoint(e.X, e.Y)
-        Dim ph As IntPtr = LayerForm.GetAncestor(hwnd, LayerForm.GA_ROOT)
-        If ph <> IntPtr.Zero AndAlso ph <> Me.Handle Then
+        Dim hwndRoot As IntPtr = LayerForm.GetAncestor(hwnd, LayerForm.GA_ROOT)
+        If hwndRoot <> IntPtr.Zero AndAlso hwndRoot <> Me.Handle Then
             Dim r As New LayerForm.RECT
             LayerForm.GetWindowRect(hwnd, r)
             CopyScreenToClipboard(Rectangle.FromLTRB(r.Left, r.Top, r.Right, r.Bottom))
