@@ -28,13 +28,13 @@ Namespace My
 		''' </summary>
 		Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
 
-			'Unhandled Exception Report Creater
+			'Unhandled Exception Report Creator
 			MenuForm.globalMouse.RemoveHook(False)
 			MessageBox.Show("Unhandled exception accrued in the application!" & Environment.NewLine _
 			                & "The application will exit. We are sorry for the inconvenience!" & vbNewLine _
 			                & vbNewLine & e.Exception.Message, "Screen Shot Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
-			Dim ExMessageString, ExString As String
+			Dim ExMessageString As String
 			Dim FileLocationString As String = My.Computer.FileSystem.SpecialDirectories.Desktop & "\ErrorReport.txt"
 			ExMessageString = "Screen Shot Error Report" & Environment.NewLine
 			' Now is written in local time and the current culture's format.
